@@ -42,8 +42,8 @@ Friend Class frmDatabaze
 	
 	Private Declare Function ShellExecute Lib "shell32.dll"  _
 		Alias "ShellExecuteA" (ByVal hWnd As Integer,  _
-		ByVal lpOperation As String, ByVal lpFile As String,  _
-		ByVal lpParameters As String, ByVal lpDirectory As String,  _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpOperation As String, ByVal lpFile As String,  _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpParameters As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpDirectory As String,  _
 		ByVal nShowCmd As Integer) As Integer
 	
 	Private Function HyperJump(ByVal URL As String) As Integer

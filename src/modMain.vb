@@ -41,8 +41,8 @@ Module modMain
 	
 	' uloženi teplate
 	
-	Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
-	Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+	Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+	Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, ByVal lpFileName As String) As Integer
 	Declare Function GetPrivateProfileInt Lib "kernel32" Alias "GetPrivateProfileIntA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 	
 	' ----------------------------------------------
@@ -483,6 +483,46 @@ Module modMain
         Kill(Cil)
     End Sub
 
+    ''' <summary>
+    ''' Rewrites the .fil file the same way. Co 1 renames the header [oldName], and an empty newName
+    ''' drops its section, header and answers. Co 2 adds newName as an answer under [oldName].
+    ''' </summary>
+    Public Sub modifyFIL(ByVal oldName As String, ByVal newName As String, ByVal Co As Integer)
+
+        Dim Zdroj As String
+        Dim Cil As String
+        Dim Vynechat As Boolean
+
+        Zdroj = Cesta & "\" & Soubor & ".fil"
+        Cil = Cesta & "\" & Soubor & ".w"
+        If Not IsFile(Zdroj) Then Exit Sub
+
+        KillFile(Cil)
+
+        FileCopy(Zdroj, Cil)
+        FileOpen(1, Cil, OpenMode.Input)
+        FileOpen(2, Zdroj, OpenMode.Output)
+        Do Until EOF(1)
+            strin = LineInput(1)
+            If Left(strin, 1) = "[" Then Vynechat = False
+            If strin = "[" & oldName & "]" Then
+                If Co = 2 Then
+                    PrintLine(2, strin)
+                    PrintLine(2, newName)
+                ElseIf newName <> "" Then
+                    PrintLine(2, "[" & newName & "]")
+                Else
+                    Vynechat = True
+                End If
+            ElseIf Not Vynechat Then
+                PrintLine(2, strin)
+            End If
+        Loop
+        FileClose(2)
+        FileClose(1)
+        Kill(Cil)
+    End Sub
+
     Public Function LoadLanguage(ByRef Prvek As String, ByRef Objekt As String) As String
 
         '----------------------------------------------
@@ -766,6 +806,44 @@ Module modMain
         Else
             Shell(runProgs(Index) & " " & Chr(34) & frmMain.DefInstance.lsvPics.SelectedItems.Item(0).Tag.ToString & Chr(34), AppWinStyle.NormalFocus)
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The recent programs, newest first, kept quoted in the settings as Prog1 to Prog5. A program
+    ''' given joins them. Each gets an item under ciOpen of frmMain and of frmView, after ciLastFile,
+    ''' so an item's index is its index in runProgs.
+    ''' </summary>
+    Public Sub LoadLastFiles(ByVal Program As String)
+
+        Dim i As Integer
+        Dim Seznam As New ArrayList
+        Dim Nabidka As System.Windows.Forms.MenuItem
+
+        If Program <> "" Then Seznam.Add(Chr(34) & Program & Chr(34))
+        For i = 1 To 5
+            INIstrin = New String(Chr(0), 255)
+            h = GetPrivateProfileString("Setting", "Prog" & i, "", INIstrin, 255, iniCesta)
+            strin = Left(INIstrin, h)
+            If strin <> "" And Seznam.Count < 5 And Not Seznam.Contains(strin) Then Seznam.Add(strin)
+        Next
+
+        ReDim runProgs(Seznam.Count)
+        For Each Nabidka In New System.Windows.Forms.MenuItem() {frmMain.DefInstance.ciOpen, frmView.DefInstance.ciOpen}
+            Do While Nabidka.MenuItems.Count > 1
+                Nabidka.MenuItems.RemoveAt(1)
+            Loop
+        Next
+        For i = 1 To Seznam.Count
+            runProgs(i) = Seznam(i - 1)
+            WritePrivateProfileString("Setting", "Prog" & i, runProgs(i), iniCesta)
+            With frmMain.DefInstance.ciOpen.MenuItems.Add(Replace(runProgs(i), Chr(34), ""), AddressOf frmMain.DefInstance.ciLastFile_Click)
+                .OwnerDraw = True
+                AddHandler .DrawItem, AddressOf frmMain.DefInstance.mi_DrawItem
+                AddHandler .MeasureItem, AddressOf frmMain.DefInstance.mi_MeasureItem
+            End With
+            frmView.DefInstance.ciOpen.MenuItems.Add(Replace(runProgs(i), Chr(34), ""), AddressOf frmView.DefInstance.ciLastFile_Click)
+        Next
 
     End Sub
 
