@@ -20,7 +20,11 @@ Friend Class frmMain
 		End Set
 	End Property
 
+	' The picture given on the command line, as the association's open command passes it.
+	Private Shared cmdObrazek As String
+
 	<STAThread()> Public Shared Sub Main()
+		cmdObrazek = Replace(Command(), Chr(34), "")
 		Application.Run(DefInstance)
 	End Sub
 
@@ -42,8 +46,7 @@ Friend Class frmMain
 	End Sub
 
 	Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-		' The association's open command passes the picture to show.
-		If Command() <> "" Then openPicture(Replace(Command(), Chr(34), ""))
+		If cmdObrazek <> "" Then openPicture(cmdObrazek)
 	End Sub
 
 	Private Sub frmMain_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
@@ -78,6 +81,7 @@ Friend Class frmMain
 			h = GetPrivateProfileString(lsvPics.SelectedItems.Item(0).Text, lsvFilters.Items.Item(i).Text, "", INIstrin, 255, Cesta & "\" & Soubor & ".pic")
 			lsvFilters.Items.Item(i).SubItems.Item(1).Text = Microsoft.VisualBasic.Left(INIstrin, h)
 		Next
+		If lsvFilters.SelectedItems.Count > 0 Then cboFilter.Text = lsvFilters.SelectedItems.Item(0).SubItems.Item(1).Text
 
 		If Not IsNothing(imgView.Image) Then imgView.Image.Dispose()
 		imgView.Image = Nothing

@@ -420,7 +420,11 @@ Friend Class frmView
         picBox.Top = CInt(Me.Height / 2 - Width / 2)
 
         picBox.SizeMode = PictureBoxSizeMode.StretchImage
-        picBox.Image = Image.FromFile(orkaAdr)
+        ' The picture is shown as a 32-bit copy: Mono's libgdiplus draws nothing for a 24-bit
+        ' image that fills the box at its own size.
+        aImage = Image.FromFile(orkaAdr)
+        picBox.Image = New Bitmap(aImage)
+        aImage.Dispose()
         Select Case Rotate
             Case 90
                 picBox.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)

@@ -99,13 +99,25 @@ static int find_key(ini_t *ini, int sec, const char *key, int *end) {
     return found;
 }
 
+/* The count of characters in the first n bytes of UTF-8 text, the "ANSI" text of Mono. */
+static int chars(const char *text, int n) {
+    int i, count = 0;
+    for (i = 0; i < n; i++) if (((unsigned char)text[i] & 0xC0) != 0x80) count++;
+    return count;
+}
+
+/* Copies value into buf (size bytes), cut before a character that does not fit; returns the
+ * count of characters copied. */
 static int copy_out(char *buf, int size, const char *value) {
     int n = (int)strlen(value);
     if (size <= 0) return 0;
-    if (n > size - 1) n = size - 1;
+    if (n > size - 1) {
+        n = size - 1;
+        while (n > 0 && ((unsigned char)value[n] & 0xC0) == 0x80) n--;
+    }
     memcpy(buf, value, n);
     buf[n] = 0;
-    return n;
+    return chars(buf, n);
 }
 
 int GetPrivateProfileStringA(const char *app, const char *key, const char *def, char *buf, int size, const char *file) {
@@ -128,6 +140,7 @@ int GetPrivateProfileStringA(const char *app, const char *key, const char *def, 
         }
         if (size > n) buf[n] = 0;
         if (size > n + 1 && n == 0) buf[1] = 0;
+        n = chars(buf, n);
     } else {
         line = sec >= 0 ? find_key(ini, sec, key, &end) : -1;
         value = line >= 0 ? trim(split_key(ini->lines[line], k, sizeof k)) : trim(d);
