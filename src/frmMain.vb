@@ -46,7 +46,10 @@ Friend Class frmMain
 	End Sub
 
 	Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
-		If cmdObrazek <> "" Then openPicture(cmdObrazek)
+		If cmdObrazek <> "" Then
+			openPicture(cmdObrazek)
+			showViewer()
+		End If
 	End Sub
 
 	Private Sub frmMain_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
@@ -108,7 +111,7 @@ Friend Class frmMain
 	End Sub
 
 	''' <summary>
-	''' Shows a picture given by its path in the viewer; a picture not listed is added first.
+	''' Makes a picture given by its path the one to view; a picture not listed is added first.
 	''' </summary>
 	Friend Sub openPicture(ByVal Obrazek As String)
 		Dim fiFile As New System.IO.FileInfo(Obrazek)
@@ -117,13 +120,12 @@ Friend Class frmMain
 			lsvPics.Items.Add(fiFile.Name).Tag = fiFile.FullName
 			picIndex = lsvPics.Items.Count - 1
 		End If
-		showViewer()
 	End Sub
 
 	Private Sub showViewer()
-		' A closed viewer is a new form, so it gets the recent programs again.
+		' A viewer closed at the last run is a new form, so it gets the recent programs again.
 		LoadLastFiles("")
-		frmView.DefInstance.Show()
+		frmView.DefInstance.ShowDialog()
 	End Sub
 
 	Public Sub ciLastFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ciLastFile.Click

@@ -363,8 +363,9 @@ Friend Class frmView
         lblTitle.Width = Len(lblTitle.Text) * 10
         lblTitle.Left = Me.Width - lblTitle.Width
         If Not IsNothing(picBox.Image) Then picBox.Image.Dispose()
-        ' Names ending in "ani" stop here: the title is updated but no image is loaded.
-        If LCase(Strings.Right(orkaAdr, 3)) = "ani" Then Exit Sub
+        ' Cursors (names ending in "ani" or "cur") stop here: the title is updated but no image
+        ' is loaded, since they can't be read as images.
+        If LCase(Strings.Right(orkaAdr, 3)) = "ani" Or LCase(Strings.Right(orkaAdr, 3)) = "cur" Then Exit Sub
         aImage = Image.FromFile(orkaAdr)
         ISize = aImage.Size
         ' Image.FromFile holds the file open until disposal. This copy is opened only to read the

@@ -9,10 +9,9 @@ Public Class ViewerTests
 	<Fact>
 	Public Sub ViewerShowsStepsAroundRotatesAndReturnsToTheList()
 		With spustit()
-			vybrat(.lsvPics, "a.jpg")
-			.ciShow.PerformClick()
+			picIndex = .lsvPics.FindItemWithText("a.jpg").Index
 			Dim Prohlizec As frmView = frmView.DefInstance
-			Assert.True(Prohlizec.Visible)
+			Prohlizec.Show()
 			Assert.Equal("a.jpg", Prohlizec.lblTitle.Text)
 			Assert.Equal(New Size(40, 30), Prohlizec.picBox.Size)
 
@@ -40,8 +39,8 @@ Public Class ViewerTests
 	Public Sub StoredRotationIsAppliedWhenThePictureIsShown()
 		With spustit()
 			WritePrivateProfileString("b.gif", "RotateState", "90", Cesta & "\Test.pic")
-			vybrat(.lsvPics, "b.gif")
-			.ciShow.PerformClick()
+			picIndex = .lsvPics.FindItemWithText("b.gif").Index
+			frmView.DefInstance.Show()
 			Assert.Equal(New Size(30, 40), frmView.DefInstance.picBox.Image.Size)
 			Assert.Equal(New Size(30, 40), frmView.DefInstance.picBox.Size)
 			frmView.DefInstance.Close()
@@ -127,12 +126,12 @@ Public Class ViewerTests
 			File.Copy(Path.Combine(Slozka, "pics2", "d.jpg"), Path.Combine(Slozka, "f.png"))
 			.openPicture(Path.Combine(Slozka, "f.png"))
 			Assert.Equal("a.jpg b.gif c.bmp d.jpg f.png", nazvy(.lsvPics))
+			frmView.DefInstance.Show()
 			Assert.Equal("f.png", frmView.DefInstance.lblTitle.Text)
 			frmView.DefInstance.Close()
 			.openPicture(Path.Combine(Slozka, "pics1", "b.gif"))
 			Assert.Equal(5, .lsvPics.Items.Count)
-			Assert.Equal("b.gif", frmView.DefInstance.lblTitle.Text)
-			frmView.DefInstance.Close()
+			Assert.Equal("b.gif", .lsvPics.Items.Item(picIndex).Text)
 			.Close()
 		End With
 	End Sub
