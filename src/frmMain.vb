@@ -48,7 +48,7 @@ Friend Class frmMain
 	Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 		If cmdObrazek <> "" Then
 			openPicture(cmdObrazek)
-			showViewer()
+			frmView.DefInstance.ShowDialog()
 		End If
 	End Sub
 
@@ -107,7 +107,7 @@ Friend Class frmMain
 	Private Sub ciShow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ciShow.Click, lsvPics.DoubleClick
 		If lsvPics.SelectedItems.Count = 0 Then Exit Sub
 		picIndex = lsvPics.SelectedItems.Item(0).Index
-		showViewer()
+		frmView.DefInstance.ShowDialog()
 	End Sub
 
 	''' <summary>
@@ -120,12 +120,6 @@ Friend Class frmMain
 			lsvPics.Items.Add(fiFile.Name).Tag = fiFile.FullName
 			picIndex = lsvPics.Items.Count - 1
 		End If
-	End Sub
-
-	Private Sub showViewer()
-		' A viewer closed at the last run is a new form, so it gets the recent programs again.
-		LoadLastFiles("")
-		frmView.DefInstance.ShowDialog()
 	End Sub
 
 	Public Sub ciLastFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ciLastFile.Click

@@ -86,6 +86,10 @@ Public Class ViewerTests
 			Assert.NotEqual(lngOldCursor, GetCursor())
 			.ciNone.PerformClick()
 			Assert.Equal(lngOldCursor, GetCursor())
+			picIndex = .lsvPics.SelectedItems.Item(0).Index
+			frmView.DefInstance.Show()
+			Assert.Equal("e.cur", frmView.DefInstance.lblTitle.Text)
+			frmView.DefInstance.Close()
 			vybrat(.lsvPics, "a.jpg")
 			Assert.False(.ciUseCur.Enabled)
 			.Close()
