@@ -403,7 +403,7 @@ Partial Class frmMain
         '
         'chdPics
         '
-        Me.chdPics.Text = "0 obrázků"
+        Me.chdPics.Text = "     "
         Me.chdPics.Width = 275
         '
         'lsvPicsMem

@@ -144,9 +144,10 @@ Friend Class frmView
             .Items.Item(picIndex).Selected = True
             .Items.Item(picIndex).EnsureVisible()
             ' The check is case-sensitive, so only names ending in lower-case "gif" keep their
-            ' image.
+            ' image. A disposed image is let go: the closed viewer is shown again.
             If Strings.Right(.Items.Item(picIndex).Text, 3) <> "gif" Then
                 If Not IsNothing(picBox.Image) Then picBox.Image.Dispose()
+                picBox.Image = Nothing
             End If
         End With
     End Sub
@@ -363,6 +364,7 @@ Friend Class frmView
         lblTitle.Width = Len(lblTitle.Text) * 10
         lblTitle.Left = Me.Width - lblTitle.Width
         If Not IsNothing(picBox.Image) Then picBox.Image.Dispose()
+        picBox.Image = Nothing
         ' Cursors (names ending in "ani" or "cur") stop here: the title is updated but no image
         ' is loaded, since they can't be read as images.
         If LCase(Strings.Right(orkaAdr, 3)) = "ani" Or LCase(Strings.Right(orkaAdr, 3)) = "cur" Then Exit Sub

@@ -19,6 +19,59 @@ Public Class MainMenuTests
 	End Sub
 
 	<Fact>
+	Public Sub NewLanguageCopiesTheCurrentOneAndAsksAgainForAnExistingName()
+		spustit()
+		useFrmData = 1
+		With frmDatabaze.DefInstance
+			.Show()
+			odpovedet("Czech", "", "English")
+			.cmdNew.PerformClick()
+			Assert.True(.lstDatabaze.Items.Contains("English"))
+			.Close()
+		End With
+		useFrmData = 0
+		Dim Jazyk As String = precist("English.lge")
+		Assert.StartsWith("[Info]" & vbLf & "Language=English" & vbLf & "MadeBy=?" & vbLf & "ContactEmail=?" & vbLf, Jazyk)
+		Assert.Contains("mnuDatabases=Databáze", Jazyk)
+		frmMain.DefInstance.Close()
+	End Sub
+
+	<Fact>
+	Public Sub NewDatabaseBecomesTheCurrentOneButNotUnderAnExistingName()
+		With spustit()
+			zapsat("Druha.fil", "[Datum]")
+			odpovedet("Druha", "")
+			.miNew.PerformClick()
+			Assert.Equal("Test", Soubor)
+			odpovedet("Nova", "")
+			.miNew.PerformClick()
+			Assert.Equal("Nova", Soubor)
+			Assert.Contains("Database=Nova", precist("PhotoFilterSpace.ini"))
+			Assert.Equal(0, .lsvFilters.Items.Count)
+			.Close()
+		End With
+	End Sub
+
+	<Fact>
+	Public Sub DeleteDatabaseRemovesItsFiles()
+		spustit()
+		zapsat("Druha.dir", Slozka)
+		zapsat("Druha.fil", "[Datum]")
+		zapsat("Druha.pic", "[a.jpg]")
+		useFrmData = 0
+		With frmDatabaze.DefInstance
+			.Show()
+			.lstDatabaze.SelectedItem = "Druha"
+			odpovedet("")
+			.cmdDel.PerformClick()
+			Assert.Equal(New Object() {"Test"}, .lstDatabaze.Items.Cast(Of Object).ToArray)
+			.Close()
+		End With
+		Assert.Empty(Directory.GetFiles(Slozka, "Druha.*"))
+		frmMain.DefInstance.Close()
+	End Sub
+
+	<Fact>
 	Public Sub LoadDatabaseListsItsFiltersAndPictures()
 		spustit()
 		zapsat("Druha.dir", Path.Combine(Slozka, "pics2"))

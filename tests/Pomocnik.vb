@@ -60,4 +60,28 @@ Module Pomocnik
 		Seznam.FindItemWithText(Text).Selected = True
 	End Sub
 
+	Private WithEvents Casovac As New Timer With {.Interval = 100}
+	Private ReadOnly Odpovedi As New Queue(Of String)
+
+	''' <summary>
+	''' Answers the next dialogs the program opens, one answer each, as a user would: the text goes
+	''' into the dialog's text box, then its default button (OK, Yes) is pressed; a dialog with
+	''' neither is closed. So no test waits for input.
+	''' </summary>
+	Public Sub odpovedet(ByVal ParamArray Texty() As String)
+		Array.ForEach(Texty, AddressOf Odpovedi.Enqueue)
+		Casovac.Start()
+	End Sub
+
+	Private Sub Casovac_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Casovac.Tick
+		Dim Okno As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+		If Okno Is Nothing Then Exit Sub
+		Dim Text As String = Odpovedi.Dequeue()
+		If Odpovedi.Count = 0 Then Casovac.Stop()
+		For Each Pole As TextBox In Okno.Controls.OfType(Of TextBox)()
+			Pole.Text = Text
+		Next
+		If Okno.AcceptButton Is Nothing Then Okno.Close() Else Okno.AcceptButton.PerformClick()
+	End Sub
+
 End Module

@@ -31,6 +31,17 @@ Public Class ViewerTests
 			Assert.Equal(.lsvPics.Items.Count - 1, picIndex)
 			Prohlizec.Close()
 			Assert.Equal(picIndex, .lsvPics.SelectedItems.Item(0).Index)
+
+			' Shown as the program shows it, the closed viewer is shown again with the stored turn.
+			Dim Obrazky As New List(Of Size)
+			AddHandler frmView.DefInstance.Shown, Sub() Obrazky.Add(frmView.DefInstance.picBox.Image.Size)
+			vybrat(.lsvPics, "a.jpg")
+			odpovedet("", "")
+			.ciShow.PerformClick()
+			WritePrivateProfileString("a.jpg", "RotateState", "90", Cesta & "\Test.pic")
+			.ciShow.PerformClick()
+			Assert.Equal({New Size(40, 30), New Size(30, 40)}, Obrazky)
+			frmView.DefInstance.Dispose()
 			.Close()
 		End With
 	End Sub
@@ -89,6 +100,9 @@ Public Class ViewerTests
 			picIndex = .lsvPics.SelectedItems.Item(0).Index
 			frmView.DefInstance.Show()
 			Assert.Equal("e.cur", frmView.DefInstance.lblTitle.Text)
+			frmView.DefInstance.backPic()
+			frmView.DefInstance.nextPic()
+			Assert.Null(frmView.DefInstance.picBox.Image)
 			frmView.DefInstance.Close()
 			vybrat(.lsvPics, "a.jpg")
 			Assert.False(.ciUseCur.Enabled)
