@@ -141,6 +141,7 @@ Module COOLMenusOfficeXP2
                                 ' a 23-pixel item, CInt(3.5) gives 4, so the shadow lands at (5,
                                 ' Top+5) and the icon at (3, Top+3), two pixels apart diagonally.
                                 EvDrawItems.Graphics.DrawImage(makeShadow(bmpShadow), (CInt(11.5 - (m_Icon.Width / 2)) + 1), EvDrawItems.Bounds.Top + CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2)) + 1)
+                                bmpShadow.Dispose()
                                 ' do the shadows
                                 EvDrawItems.Graphics.DrawImage(m_Icon, (CInt(11.5 - (m_Icon.Width / 2)) - 1), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))) - 1)
                                 'then draw icon
@@ -178,17 +179,22 @@ Module COOLMenusOfficeXP2
                             If Not drawHazyIcons Then
                                 EvDrawItems.Graphics.DrawImage(m_Icon, (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
                             Else
-                                EvDrawItems.Graphics.DrawImage(CreateHazyImage(m_Icon), (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
+                                Using Hazy As Image = CreateHazyImage(m_Icon)
+                                    EvDrawItems.Graphics.DrawImage(Hazy, (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
+                                End Using
                             End If
                         Else
                             If drawDisabledIcons Then
-                                EvDrawItems.Graphics.DrawImage(CreateDisabledImage(m_Icon, Color.FromArgb(255, 180, 177, 163), Color.FromArgb(255, 239, 237, 222)), (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
+                                Using Disabled As Image = CreateDisabledImage(m_Icon, Color.FromArgb(255, 180, 177, 163), Color.FromArgb(255, 239, 237, 222))
+                                    EvDrawItems.Graphics.DrawImage(Disabled, (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
+                                End Using
                             Else
                                 EvDrawItems.Graphics.DrawImage(m_Icon, (CInt(11.5 - (m_Icon.Width / 2))), EvDrawItems.Bounds.Top + (CInt((EvDrawItems.Bounds.Height / 2) - (m_Icon.Height / 2))))
                             End If
                         End If
 
                     End If
+                    BiColorfulBrush.Dispose()
                     WithBorder = False
                     'Make sure it doesn't dispose of SelectBrush.
                 End If
@@ -206,14 +212,15 @@ Module COOLMenusOfficeXP2
                 'If Mi.enabled then set the TextBrush to the color Black.
                 'Set the Textbrush to a SolidBrush with the color 197, 194, 184
                 If Mi.Enabled Then SelectBrush = TextBrush Else SelectBrush = New SolidBrush(Color.FromArgb(255, 197, 194, 184))
+                If Not Mi.Enabled AndAlso TextBrush IsNot Nothing Then TextBrush.Dispose()
                 Dim MenuText As String  'Add some spaces where the Shortcut text needs to be written.
-                If Mi.Shortcut <> Shortcut.None Then
+                If Mi.ShowShortcut And Mi.Shortcut <> Shortcut.None Then
                     Dim MiShortcutText As String
                     MiShortcutText = Mi.Shortcut.ToString()
-                    ' Shortcut enum names such as "CtrlS" become "Ctrl+S". Only the final
-                    ' character is kept after "Ctrl+".
+                    ' Shortcut enum names such as "CtrlShiftF1" are named by the Keys converter,
+                    ' "Ctrl+Shift+F1", as GetRealText does.
                     If Left(MiShortcutText, 4) = "Ctrl" Then
-                        MiShortcutText = Left(MiShortcutText, 4) & "+" & Right(MiShortcutText, 1)
+                        MiShortcutText = TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(CType(Mi.Shortcut, Keys))
                     Else
                         MiShortcutText = MiShortcutText
                     End If
@@ -389,8 +396,8 @@ Module COOLMenusOfficeXP2
 
 
     ''' <summary>
-    ''' Any pixel whose ARGB is not exactly 0 becomes black at alpha 80. That includes fully
-    ''' transparent pixels with non-zero RGB. The argument itself is changed and returned.
+    ''' Any pixel that is not fully transparent becomes black at alpha 80. The argument itself is
+    ''' changed and returned.
     ''' </summary>
     Private Function makeShadow(ByVal ShadowFor As Drawing.Bitmap) As Bitmap
         Dim Xloc As Integer, Yloc As Integer
@@ -398,7 +405,7 @@ Module COOLMenusOfficeXP2
         For Xloc = 0 To ShadowFor.Width - 1
             For Yloc = 0 To ShadowFor.Height - 1
                 PixColor = ShadowFor.GetPixel(Xloc, Yloc)
-                If PixColor.ToArgb <> 0 Then
+                If PixColor.A <> 0 Then
                     ShadowFor.SetPixel(Xloc, Yloc, Color.FromArgb(80, 0, 0, 0))
                 End If
             Next

@@ -65,6 +65,7 @@ Module clsNGSRegistry
             key = key.CreateSubKey(strKey)
         Catch
             'just bury it
+            key = Nothing
         End Try
 
         'determine if key was created
@@ -82,6 +83,7 @@ Module clsNGSRegistry
     Public Function DeleteKey(ByVal lngrootkey As Integer, ByVal strKey As String, Optional ByVal bRecursive As Boolean = False) As Boolean
 
         Dim keybase As RegistryKey
+        Dim keychild As RegistryKey
 
         ' Returning early on a missing key means the OpenSubKey below is expected to find the key
         ' before SubKeyCount is read.
@@ -97,11 +99,13 @@ Module clsNGSRegistry
         'which works on the children recursively but we dont want to delete
         'children if it isnt necessary.  if it isnt necesary than we use 
         'delete subkey.
-        If keybase.OpenSubKey(strKey).SubKeyCount > 0 Then
+        keychild = keybase.OpenSubKey(strKey)
+        If keychild.SubKeyCount > 0 Then
             keybase.DeleteSubKeyTree(strKey)
         Else
             keybase.DeleteSubKey(strKey)
         End If
+        keychild.Close()
 
 
         keybase.Close()
@@ -158,6 +162,7 @@ Module clsNGSRegistry
             key = key.OpenSubKey(strKey, True)
         Catch
             CreateValue = False
+            key = Nothing
         End Try
         If Not key Is Nothing Then
             key.SetValue(strValName, objVal)

@@ -117,8 +117,8 @@ Public Class frmAssoc
             If .CheckedItems.Count = 0 Then
                 clsNGSRegistry.DeleteKey(0, Koren, False)
             Else
-                ' The quotes around %1 keep a path with spaces as a single argument.
-                clsNGSRegistry.CreateValue(0, Koren & "\Shell\Open\Command", "", Application.ExecutablePath & " " & """" & "%1" & """")
+                ' The quotes around the program and %1 keep a path with spaces as a single argument.
+                clsNGSRegistry.CreateValue(0, Koren & "\Shell\Open\Command", "", """" & Application.ExecutablePath & """ " & """" & "%1" & """")
                 ' The ",0" suffix picks the first icon stored in the executable.
                 clsNGSRegistry.CreateValue(0, Koren & "\DefaultIcon", "", Application.ExecutablePath & ",0")
             End If

@@ -430,7 +430,7 @@ Partial Class frmMain
         '
         'chdFilters
         '
-        Me.chdFilters.Text = "Filtr"
+        Me.chdFilters.Text = "     "
         Me.chdFilters.Width = 140
         '
         'chdAnswers

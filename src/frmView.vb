@@ -91,7 +91,10 @@ Friend Class frmView
 
         If a <> -1 Then e.Graphics.DrawImageUnscaled(frmMain.DefInstance.imgMain.Images.Item(a), e.Bounds.Left + 1, e.Bounds.Top + 1)
 
-        e.Graphics.DrawString(iMb.Text, eFont, New SolidBrush(iColor), aframe, sf)
+        Using Stetec As New SolidBrush(iColor)
+            e.Graphics.DrawString(iMb.Text, eFont, Stetec, aframe, sf)
+        End Using
+        sf.Dispose()
     End Sub
 
     Private Sub miDel_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles ciOpen.MeasureItem, ciClose.MeasureItem, ciSize.MeasureItem, ciRotate.MeasureItem, ciFullScreen.MeasureItem, ciBack.MeasureItem, ciNext.MeasureItem
@@ -107,6 +110,7 @@ Friend Class frmView
         ' Each item is at least one small icon tall.
         e.ItemHeight = Math.Max(iSize.Height + 2, SystemInformation.SmallIconSize.Height + 2)
         e.ItemWidth = MaxMenuWidth
+        sf.Dispose()
     End Sub
 
     Private Sub frmView_KeyUp(ByVal eventSender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
@@ -355,8 +359,9 @@ Friend Class frmView
         orkaAdr = frmMain.DefInstance.lsvPics.Items.Item(picIndex).Tag.ToString
         If Not IsFile(orkaAdr) Then
             ' The item is dropped and nothing is shown. picIndex is left unchanged, so it now
-            ' points at the item that followed.
+            ' points at the item that followed, the first one when the last was dropped.
             frmMain.DefInstance.lsvPics.Items.Item(picIndex).Remove()
+            If picIndex = frmMain.DefInstance.lsvPics.Items.Count Then picIndex = 0
             Exit Sub
         End If
         lblTitle.Text = frmMain.DefInstance.lsvPics.Items.Item(picIndex).Text
@@ -396,16 +401,16 @@ Friend Class frmView
         If Not CBool(LCase(orkaAdr) Like "*.ico") Then
             ' This is the box width divided by the box height. It keeps the aspect while one side
             ' is capped at the form size. For example, 2000x1000 on a 1000x800 form gives 2, so
-            ' the box is 1000x500.
+            ' the box is 1000x500. The box's sides, turned as stored, are checked against the form.
             eWidth = CDbl(Height / Width)
-            If ISize.Width > Me.Width Then
+            If Height > Me.Width Then
                 Height = Me.Width
                 Width = CInt(Height / eWidth)
                 If Width > Me.Height Then
                     Width = Me.Height
                     Height = CInt(Width * eWidth)
                 End If
-            ElseIf ISize.Height > Me.Height Then
+            ElseIf Width > Me.Height Then
                 Width = Me.Height
                 Height = CInt(Width * eWidth)
                 If Height > Me.Width Then

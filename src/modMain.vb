@@ -58,7 +58,7 @@ Module modMain
 	''' It also carries signals: loadDirs treats -333 as "retry after the folder dialog", and
 	''' FullScreen reads 0 as "re-apply the current mode".
 	''' </summary>
-	Public a As Short
+	Public a As Integer
 	Public useFrmData As Short
 	Public picIndex As Integer
 	Public h As Integer
@@ -149,7 +149,7 @@ Module modMain
 	''' Case-insensitive match by display name. The first match wins and -1 means absent. Pictures
 	''' with the same name in different folders resolve to the first one scanned.
 	''' </summary>
-	Public Function checkPicItemIndex(ByRef Tex As String) As Short
+	Public Function checkPicItemIndex(ByRef Tex As String) As Integer
 		
 		checkPicItemIndex = -1
 		For a = 0 To frmMain.DefInstance.lsvPics.Items.Count - 1
@@ -161,7 +161,7 @@ Module modMain
 		
 	End Function
 
-	Public Function checkItemMemIndex(ByRef Tex As String) As Short
+	Public Function checkItemMemIndex(ByRef Tex As String) As Integer
 		
 		checkItemMemIndex = -1
 		For a = 0 To frmMain.DefInstance.lsvPicsMem.Items.Count - 1
@@ -556,7 +556,7 @@ Module modMain
             Case "frmMain"
                 With frmMain.DefInstance
                     .gbxAnswer.Text = LoadLanguage(Prvek, "gbxAnswer.Text")
-                    .chdFilters.Text = LoadLanguage(Prvek, "ColumnHeader") & "   " & Microsoft.VisualBasic.Right(.chdPics.Text, 5)
+                    .chdFilters.Text = LoadLanguage(Prvek, "ColumnHeader") & "   " & Microsoft.VisualBasic.Right(.chdFilters.Text, 5)
                     .chdAnswers.Text = LoadLanguage("Others", "Answer")
                     .chdPics.Text = Format((.lsvPics.Items.Count), "#,###0 ") & LoadLanguage("Others", "Pics") & "   " & Microsoft.VisualBasic.Right(.chdPics.Text, 5)
                     .miNastavit.Text = LoadLanguage(Prvek, "cmdNastavit.Tip")
@@ -879,7 +879,7 @@ Module modMain
 
     ''' <summary>
     ''' Recurses depth-first. Files of a folder are listed before its subfolders. The skipped system
-    ''' folder names apply at every depth.
+    ''' folder names apply at every depth, and so does a subfolder that may not be listed.
     ''' </summary>
     Public Sub getDirs(ByVal mainPath As String)
         Dim Dirs() As String
@@ -888,8 +888,11 @@ Module modMain
         For Each Dir As String In Dirs
             fiFile = New System.IO.DirectoryInfo(Dir)
             If (Not LCase(fiFile.Name) = "system volume information") And (Not LCase(fiFile.Name) = "recycler") And (Not LCase(fiFile.Name) = "recycled") Then
-                FindFiles(Dir)
-                getDirs(Dir)
+                Try
+                    FindFiles(Dir)
+                    getDirs(Dir)
+                Catch ex As System.UnauthorizedAccessException
+                End Try
             End If
         Next
     End Sub
@@ -931,17 +934,20 @@ Module modMain
             frmMain.DefInstance.lsvPicsMem.Items.Clear()
 
             Dim fiFile As System.IO.DirectoryInfo
-            Do Until EOF(1)
-                strin = LineInput(1)
+            Try
+                Do Until EOF(1)
+                    strin = LineInput(1)
 
-                fiFile = New System.IO.DirectoryInfo(strin)
+                    fiFile = New System.IO.DirectoryInfo(strin)
 
-                If (fiFile.Exists) Then
-                    FindFiles(strin)
-                    getDirs(strin)
-                End If
-            Loop
-            FileClose(1)
+                    If (fiFile.Exists) Then
+                        FindFiles(strin)
+                        getDirs(strin)
+                    End If
+                Loop
+            Finally
+                FileClose(1)
+            End Try
             loadPics()
             frmMain.DefInstance.Cursor = System.Windows.Forms.Cursors.Default
             If frmMain.DefInstance.lsvPics.Items.Count = 0 Then

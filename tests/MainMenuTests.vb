@@ -120,6 +120,12 @@ Public Class MainMenuTests
 			Assert.Equal("a.jpg b.gif c.bmp d.jpg", nazvy(.lsvPics))
 			Assert.True(.miAll.Checked)
 			Assert.False(.miNews.Checked)
+
+			' A mask over more pictures than a Short counts.
+			.lsvPicsMem.Items.AddRange(Enumerable.Range(0, 32768).Select(Function(i) New ListViewItem("p" & i & ".jpg")).ToArray())
+			Mask = "*.GIF"
+			loadPics()
+			Assert.Equal("b.gif", nazvy(.lsvPics))
 			.Close()
 		End With
 	End Sub

@@ -42,6 +42,15 @@ Public Class ViewerTests
 			.ciShow.PerformClick()
 			Assert.Equal({New Size(40, 30), New Size(30, 40)}, Obrazky)
 			frmView.DefInstance.Dispose()
+
+			' A last picture gone from the disk is dropped when stepped onto; closing selects the first.
+			File.Delete(.lsvPics.Items.Item(3).Tag.ToString)
+			picIndex = 2
+			frmView.DefInstance.Show()
+			frmView.DefInstance.nextPic()
+			frmView.DefInstance.Close()
+			Assert.Equal(3, .lsvPics.Items.Count)
+			Assert.Equal(0, .lsvPics.SelectedItems.Item(0).Index)
 			.Close()
 		End With
 	End Sub
@@ -54,6 +63,18 @@ Public Class ViewerTests
 			frmView.DefInstance.Show()
 			Assert.Equal(New Size(30, 40), frmView.DefInstance.picBox.Image.Size)
 			Assert.Equal(New Size(30, 40), frmView.DefInstance.picBox.Size)
+
+			' A picture that fits the viewer but is turned taller than it is fitted turned.
+			Dim Vyska As Integer = frmView.DefInstance.Height
+			frmView.DefInstance.Close()
+			Using Bmp As New Bitmap(Vyska + 20, 20)
+				Bmp.Save(Path.Combine(Slozka, "pics2", "e.jpg"), Imaging.ImageFormat.Jpeg)
+			End Using
+			WritePrivateProfileString("e.jpg", "RotateState", "90", Cesta & "\Test.pic")
+			loadDirs()
+			picIndex = .lsvPics.FindItemWithText("e.jpg").Index
+			frmView.DefInstance.Show()
+			Assert.Equal(Vyska, frmView.DefInstance.picBox.Height)
 			frmView.DefInstance.Close()
 			.Close()
 		End With
@@ -120,7 +141,7 @@ Public Class ViewerTests
 			.cmdUse.PerformClick()
 		End With
 		Assert.Equal(Koren, clsNGSRegistry.QueryValue(0, ".jpeg", "", ""))
-		Assert.Equal(Application.ExecutablePath & " ""%1""", clsNGSRegistry.QueryValue(0, Koren & "\Shell\Open\Command", "", ""))
+		Assert.Equal("""" & Application.ExecutablePath & """ ""%1""", clsNGSRegistry.QueryValue(0, Koren & "\Shell\Open\Command", "", ""))
 		With frmAssoc.DefInstance
 			.Show()
 			Assert.Equal(8, .lsvAss.CheckedItems.Count)
