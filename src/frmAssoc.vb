@@ -58,12 +58,10 @@ Public Class frmAssoc
 #Region " Form events "
 
     Private Sub frmAssoc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Jazyk As String = "frmAssociation"
-        Call changeLanguage(Jazyk)
+        Call changeLanguage("frmAssociation")
         With lsvAss
             .Items.Clear()
-            Dim itmX As ListView.ListViewItemCollection = .Items
-            With itmX
+            With .Items
                 .Add(".bmp")
                 .Add(".gif")
                 .Add(".jpg")
@@ -118,7 +116,7 @@ Public Class frmAssoc
                 clsNGSRegistry.DeleteKey(0, Koren, False)
             Else
                 ' The quotes around the program and %1 keep a path with spaces as a single argument.
-                clsNGSRegistry.CreateValue(0, Koren & "\Shell\Open\Command", "", """" & Application.ExecutablePath & """ " & """" & "%1" & """")
+                clsNGSRegistry.CreateValue(0, Koren & "\Shell\Open\Command", "", """" & Application.ExecutablePath & """ ""%1""")
                 ' The ",0" suffix picks the first icon stored in the executable.
                 clsNGSRegistry.CreateValue(0, Koren & "\DefaultIcon", "", Application.ExecutablePath & ",0")
             End If

@@ -60,9 +60,9 @@ Friend Class frmDatabaze
 				MsgBoxStyle.Question + MsgBoxStyle.YesNo, LoadLanguage("Others", "Question")) = MsgBoxResult.No Then Exit Sub
 		
 		' Deleting a database removes all three files that share its name.
-		KillFile((Cesta & "\" & strin & ".dir"))
-        KillFile((Cesta & "\" & strin & ".pic"))
-        KillFile((Cesta & "\" & strin & ".fil"))
+		KillFile(Cesta & "\" & strin & ".dir")
+        KillFile(Cesta & "\" & strin & ".pic")
+        KillFile(Cesta & "\" & strin & ".fil")
 		
 		lstDatabaze.Items.Remove(lstDatabaze.SelectedItems(0))
 		
@@ -84,29 +84,23 @@ Friend Class frmDatabaze
 XTryIT: 
 			' The new language file is a copy of the current one, so nothing is created when the
 			' current language has no .lge file.
-			If IsFile((Cesta & "\" & Jazyk & ".lge")) = False Then Exit Sub
+			If IsFile(Cesta & "\" & Jazyk & ".lge") = False Then Exit Sub
 			
 			strin = Trim(InputBox(LoadLanguage("frmDatabaze", "NewLge1"), LoadLanguage("frmDatabaze", "NewLge2"), ""))
 			If strin = "" Then Exit Sub
 			
-			If IsFile((Cesta & "\" & strin & ".lge")) = True Then
-                Dim rq(4) As String
-				rq(0) = LoadLanguage("Others", "Language")
-                rq(1) = " "
-                rq(2) = UCase(strin)
-                rq(3) = " "
-				rq(4) = LoadLanguage("Others", "Exists")
-				MsgBox(rq(0) + rq(1) + rq(2) + rq(3) + rq(4), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, frmMain.DefInstance.Text)
+			If IsFile(Cesta & "\" & strin & ".lge") = True Then
+				MsgBox(LoadLanguage("Others", "Language") & " " & UCase(strin) & " " & LoadLanguage("Others", "Exists"), MsgBoxStyle.Information + MsgBoxStyle.OkOnly, frmMain.DefInstance.Text)
 				GoTo XTryIT
 			End If
 			
-			FileCopy((Cesta & "\" & Jazyk & ".lge"), (Cesta & "\" & strin & ".lge"))
+			FileCopy(Cesta & "\" & Jazyk & ".lge", Cesta & "\" & strin & ".lge")
 			
-			WritePrivateProfileString("Info", "Language", strin, (Cesta & "\" & strin & ".lge"))
-			WritePrivateProfileString("Info", "MadeBy", "?", (Cesta & "\" & strin & ".lge"))
-			WritePrivateProfileString("Info", "ContactEmail", "?", (Cesta & "\" & strin & ".lge"))
-			WritePrivateProfileString("Info", "ContactURL", "?", (Cesta & "\" & strin & ".lge"))
-			WritePrivateProfileString("Info", "Version", "1.0", (Cesta & "\" & strin & ".lge"))
+			WritePrivateProfileString("Info", "Language", strin, Cesta & "\" & strin & ".lge")
+			WritePrivateProfileString("Info", "MadeBy", "?", Cesta & "\" & strin & ".lge")
+			WritePrivateProfileString("Info", "ContactEmail", "?", Cesta & "\" & strin & ".lge")
+			WritePrivateProfileString("Info", "ContactURL", "?", Cesta & "\" & strin & ".lge")
+			WritePrivateProfileString("Info", "Version", "1.0", Cesta & "\" & strin & ".lge")
 			
 			lstDatabaze.Items.Add(strin)
 			
@@ -115,14 +109,7 @@ XTryIT:
 			' h is the length of the path written, and Left drops the rest of the 255-space
 			' buffer.
 			h = GetWindowsDirectory(winDir, 255)
-                Dim pq(5) As String
-            pq(0) = Microsoft.VisualBasic.Left(winDir, h)
-            pq(1) = "\notepad.exe """
-            pq(2) = Cesta
-            pq(3) = "\"
-            pq(4) = strin
-            pq(5) = ".lge"""
-            Shell((pq(0) + pq(1) + pq(2) + pq(3) + pq(4) + pq(5)), AppWinStyle.NormalFocus)
+			Shell(Microsoft.VisualBasic.Left(winDir, h) & "\notepad.exe """ & Cesta & "\" & strin & ".lge""", AppWinStyle.NormalFocus)
 		Else
 			Call newDatabase()
             frmDatabaze.DefInstance.Tag = "1"
@@ -146,7 +133,7 @@ XTryIT:
 		
 		' The language is saved either way, but with Czech and no Czech.lge file, changeLanguage
 		' is not called.
-		If Jazyk = "Czech" And IsFile((Cesta & "\" & Jazyk & ".lge")) = False Then
+		If Jazyk = "Czech" And IsFile(Cesta & "\" & Jazyk & ".lge") = False Then
             Me.Close()
 		Else
 			Call changeLanguage("frmMain")
@@ -167,7 +154,7 @@ XTryIT:
 	Function checkDatabazeIndex(ByRef Tex As String) As Short
 		
 		For a = 0 To lstDatabaze.Items.Count - 1
-            If LCase(Tex) = LCase(lstDatabaze.Items.Item(a).ToString) Then Return CShort(a)
+            If LCase(Tex) = LCase(lstDatabaze.Items.Item(a).ToString) Then Return a
 		Next 
 		
 	End Function

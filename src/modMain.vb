@@ -137,7 +137,7 @@ Module modMain
     Public Function checkPicItemExist(ByRef Tex As String) As Boolean
 
 		For a = 0 To frmMain.DefInstance.lsvPics.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvPics.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvPics.Items.Item(a).Text) Then
 				checkPicItemExist = True
 				Exit For
 			End If
@@ -153,7 +153,7 @@ Module modMain
 		
 		checkPicItemIndex = -1
 		For a = 0 To frmMain.DefInstance.lsvPics.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvPics.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvPics.Items.Item(a).Text) Then
 				checkPicItemIndex = a
 				Exit For
 			End If
@@ -165,7 +165,7 @@ Module modMain
 		
 		checkItemMemIndex = -1
 		For a = 0 To frmMain.DefInstance.lsvPicsMem.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvPicsMem.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvPicsMem.Items.Item(a).Text) Then
 				checkItemMemIndex = a
 				Exit For
 			End If
@@ -175,7 +175,7 @@ Module modMain
 
 	Public Function checkItemMemExist(ByRef Tex As String) As Boolean
 		For a = 0 To frmMain.DefInstance.lsvPicsMem.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvPicsMem.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvPicsMem.Items.Item(a).Text) Then
 				checkItemMemExist = True
 				Exit For
 			End If
@@ -185,7 +185,7 @@ Module modMain
 	Public Function checkItemFilterExist(ByRef Tex As String) As Boolean
 		
 		For a = 0 To frmMain.DefInstance.lsvFilters.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvFilters.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvFilters.Items.Item(a).Text) Then
 				checkItemFilterExist = True
 				Exit For
 			End If
@@ -197,7 +197,7 @@ Module modMain
 		
 		checkItemFilterIndex = -1
 		For a = 0 To frmMain.DefInstance.lsvFilters.Items.Count - 1
-			If LCase(Tex) = LCase(CType(frmMain.DefInstance.lsvFilters.Items.Item(a), System.Windows.Forms.ListViewItem).Text) Then
+			If LCase(Tex) = LCase(frmMain.DefInstance.lsvFilters.Items.Item(a).Text) Then
 				checkItemFilterIndex = a
 				Exit For
 			End If
@@ -234,8 +234,6 @@ Module modMain
         Dim Tak As Boolean
         Dim D As String
         Dim Nic As String
-        Dim Vys As String
-        Dim Pom As String
         Dim Typ As String
 
         D = Cesta & "\" & Soubor & ".pic"
@@ -293,9 +291,7 @@ Module modMain
 
 
                 If .lsvPics.Items.Count = 0 Then
-                    Vys = "Others"
-                    Pom = "NonePic"
-                    MsgBox(LoadLanguage(Vys, Pom), MsgBoxStyle.Information, .Text)
+                    MsgBox(LoadLanguage("Others", "NonePic"), MsgBoxStyle.Information, .Text)
 
                     .miAll.Checked = True
                     .ciAll.Checked = True
@@ -320,7 +316,7 @@ Module modMain
                             h = GetPrivateProfileString(.lsvPicsMem.Items.Item(a).Text, vbNullString, "", strin, 255, D)
                             If h <= 0 Then .lsvPics.Items.Add(.lsvPicsMem.Items.Item(a).Text).Tag = .lsvPicsMem.Items.Item(a).Tag
                         Else
-                            frmMain.DefInstance.miNews.Checked = False
+                            .miNews.Checked = False
                             .lsvPics.Items.Add(.lsvPicsMem.Items.Item(a).Text).Tag = .lsvPicsMem.Items.Item(a).Tag
                         End If
                     End If
@@ -378,7 +374,7 @@ Module modMain
 
             ' Format "#,###0 " turns 1234 into "1,234 " (the separator follows the culture) and 0
             ' into "0 ". The last 5 characters of the old header text are carried over.
-            frmMain.DefInstance.chdPics.Text = Format((.lsvPics.Items.Count), "#,###0 ") & LoadLanguage("Others", "Pics") & "   " & Microsoft.VisualBasic.Right(frmMain.DefInstance.chdPics.Text, 5)
+            .chdPics.Text = Format(.lsvPics.Items.Count, "#,###0 ") & LoadLanguage("Others", "Pics") & "   " & Microsoft.VisualBasic.Right(.chdPics.Text, 5)
             If .lsvPics.Items.Count = 0 Then
                 .imgView.Visible = False
                 .imgView.Cursor = System.Windows.Forms.Cursors.Default
@@ -558,7 +554,7 @@ Module modMain
                     .gbxAnswer.Text = LoadLanguage(Prvek, "gbxAnswer.Text")
                     .chdFilters.Text = LoadLanguage(Prvek, "ColumnHeader") & "   " & Microsoft.VisualBasic.Right(.chdFilters.Text, 5)
                     .chdAnswers.Text = LoadLanguage("Others", "Answer")
-                    .chdPics.Text = Format((.lsvPics.Items.Count), "#,###0 ") & LoadLanguage("Others", "Pics") & "   " & Microsoft.VisualBasic.Right(.chdPics.Text, 5)
+                    .chdPics.Text = Format(.lsvPics.Items.Count, "#,###0 ") & LoadLanguage("Others", "Pics") & "   " & Microsoft.VisualBasic.Right(.chdPics.Text, 5)
                     .miNastavit.Text = LoadLanguage(Prvek, "cmdNastavit.Tip")
                     .miFiltrovat.Text = LoadLanguage(Prvek, "cmdProbrat.Tip")
                     .miNew.Text = LoadLanguage(Prvek, "cmdNovy")
@@ -699,24 +695,15 @@ Module modMain
 
     Public Sub newDatabase()
 
-        Dim Soubory(4) As String
-        Dim Pom As String
-
         System.Windows.Forms.Application.DoEvents()
 
-        Pom = LoadLanguage("frmMain", "cmdNovy1")
-        strin = Trim(InputBox(Pom, LoadLanguage("frmMain", "cmdNovy2")))
+        strin = Trim(InputBox(LoadLanguage("frmMain", "cmdNovy1"), LoadLanguage("frmMain", "cmdNovy2")))
 
         If strin = "" Then Exit Sub
         ' A name is refused if any of its .dir, .pic or .fil files exists. Only the setting is
         ' written here; the files themselves are not created.
         If Dir(Cesta & "\" & strin & ".dir") <> "" Or Dir(Cesta & "\" & strin & ".pic") <> "" Or Dir(Cesta & "\" & strin & ".fil") <> "" Then
-            Soubory(0) = LoadLanguage("Others", "Database")
-            Soubory(1) = " "
-            Soubory(2) = UCase(strin)
-            Soubory(3) = " "
-            Soubory(4) = LoadLanguage("Others", "Exists")
-            MsgBox((Soubory(0) & Soubory(1) & Soubory(2) & Soubory(3) & Soubory(4)), MsgBoxStyle.Information, "info")
+            MsgBox(LoadLanguage("Others", "Database") & " " & UCase(strin) & " " & LoadLanguage("Others", "Exists"), MsgBoxStyle.Information, "info")
             Exit Sub
         End If
 
@@ -756,11 +743,10 @@ Module modMain
     Public Sub StartCursor()
 
         ' A copy of the current cursor is kept so RestoreCursor can put the system arrow back.
-        ' 32512 is OCR_NORMAL.
         lngOldCursor = CopyIcon(GetCursor())
         If IsFile(Cesta & "\cur.ani") Then
             lngNewCursor = LoadCursorFromFile(Cesta & "\cur.ani")
-            SetSystemCursor(lngNewCursor, 32512)
+            SetSystemCursor(lngNewCursor, OCR_NORMAL)
         End If
 
     End Sub
@@ -769,7 +755,7 @@ Module modMain
 
         If Not IsFile(Cur) Then Exit Sub
         lngNewCursor = LoadCursorFromFile(Cur)
-        SetSystemCursor(lngNewCursor, 32512)
+        SetSystemCursor(lngNewCursor, OCR_NORMAL)
 
     End Sub
 
@@ -778,7 +764,7 @@ Module modMain
         ' Restores only when both a saved cursor and a replacement exist, so the system cursor is
         ' never set to handle 0.
         If lngOldCursor = 0 Or lngNewCursor = 0 Then Exit Sub
-        SetSystemCursor(lngOldCursor, 32512)
+        SetSystemCursor(lngOldCursor, OCR_NORMAL)
 
     End Sub
 
@@ -951,11 +937,7 @@ Module modMain
             loadPics()
             frmMain.DefInstance.Cursor = System.Windows.Forms.Cursors.Default
             If frmMain.DefInstance.lsvPics.Items.Count = 0 Then
-                Dim Vys As String
-                Dim Nic As String
-                Nic = "Others"
-                Vys = "NoPicture"
-                MsgBox(LoadLanguage(Nic, Vys), MsgBoxStyle.Information, frmMain.DefInstance.Text)
+                MsgBox(LoadLanguage("Others", "NoPicture"), MsgBoxStyle.Information, frmMain.DefInstance.Text)
 
                 frmDir.DefInstance.ShowDialog()
                 If a = -333 Then loadDirs()
@@ -1006,7 +988,7 @@ Module modMain
             End If
         Loop
         FileClose(1)
-        Return (pomList)
+        Return pomList
     End Function
 
 
