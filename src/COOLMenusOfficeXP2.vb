@@ -221,8 +221,6 @@ Module COOLMenusOfficeXP2
                     ' "Ctrl+Shift+F1", as GetRealText does.
                     If Left(MiShortcutText, 4) = "Ctrl" Then
                         MiShortcutText = TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(CType(Mi.Shortcut, Keys))
-                    Else
-                        MiShortcutText = MiShortcutText
                     End If
                     MenuText = Mi.Text + "    " + MiShortcutText
                 Else
@@ -247,7 +245,7 @@ Module COOLMenusOfficeXP2
                 'Draw a Rect for the SideBar part of the image - Looks good in MSOffice style...
 
                 'Draw the Seperator Bar...
-                EvDrawItems.Graphics.FillRectangle(New Drawing.SolidBrush(Color.FromArgb(255, 197, 194, 184)), 38, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width - 0, EvDrawItems.Bounds.Height)
+                EvDrawItems.Graphics.FillRectangle(New Drawing.SolidBrush(Color.FromArgb(255, 197, 194, 184)), 38, EvDrawItems.Bounds.Top, EvDrawItems.Bounds.Width, EvDrawItems.Bounds.Height)
 
                 BiColorfulBrush.Dispose()
                 BiColorfulBrush = Nothing
@@ -272,17 +270,17 @@ Module COOLMenusOfficeXP2
                 EvDrawItems.Graphics.DrawRectangle(penColor, 2, EvDrawItems.Bounds.Top + 2, 18, 18)
 
                 '(it actually draws the check mark if it is checked)
-                Dim CustChoiBox(2) As Point
+                Dim CheckMark(2) As Point
                 ' The check mark is a two-segment line relative to the item top: down-right from
                 ' (8,10) to (10,12), then up-right to (14,8).
-                CustChoiBox(0) = New Point(8, EvDrawItems.Bounds.Top + 10)
-                CustChoiBox(1) = New Point(10, EvDrawItems.Bounds.Top + 12)
-                CustChoiBox(2) = New Point(14, EvDrawItems.Bounds.Top + 8)
+                CheckMark(0) = New Point(8, EvDrawItems.Bounds.Top + 10)
+                CheckMark(1) = New Point(10, EvDrawItems.Bounds.Top + 12)
+                CheckMark(2) = New Point(14, EvDrawItems.Bounds.Top + 8)
 
                 If Mi.Enabled Then
-                    EvDrawItems.Graphics.DrawLines(New Pen(Color.Black), CustChoiBox)
+                    EvDrawItems.Graphics.DrawLines(New Pen(Color.Black), CheckMark)
                 Else
-                    EvDrawItems.Graphics.DrawLines(New Pen(Color.Gray), CustChoiBox)
+                    EvDrawItems.Graphics.DrawLines(New Pen(Color.Gray), CheckMark)
                 End If
             End If
 
@@ -342,7 +340,7 @@ Module COOLMenusOfficeXP2
     Public Sub MeasureItem(ByVal EvMeasureItem As MeasureItemEventArgs, ByVal Mi As MenuItem)
 
         Dim StringF As New StringFormat    'Used for setting the String Props for MenuItems
-        Dim MainM As Menu = CType(Mi, Menu).GetMainMenu()
+        Dim MainM As Menu = Mi.GetMainMenu()
 
         If Mi.Parent IsNot MainM Then
             ''If the MenuItem was not added to the MainMenu control itself,..
@@ -391,7 +389,6 @@ Module COOLMenusOfficeXP2
             StringF = Nothing
         End If
 
-        StringF = Nothing ''Dispose the item measuring tool...
     End Sub
 
 
@@ -410,7 +407,7 @@ Module COOLMenusOfficeXP2
                 End If
             Next
         Next
-        Return (ShadowFor)
+        Return ShadowFor
 
     End Function
 
@@ -418,11 +415,11 @@ Module COOLMenusOfficeXP2
         'get the text of the menu item
         Dim str As String
         str = Mi.Text
-        ' The Shortcut value is cast to Keys so the converter gives a key name such as "Ctrl+S".
-        ' Char 9 is a tab before it.
-        If Mi.ShowShortcut And Mi.Shortcut <> 0 Then
+        ' The Shortcut value is cast to Keys so the converter gives a key name such as "Ctrl+S",
+        ' after a tab.
+        If Mi.ShowShortcut And Mi.Shortcut <> Shortcut.None Then
             Dim MyKey As Keys = CType(Mi.Shortcut, Keys)
-            str = str & Convert.ToChar(9) & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(MyKey)
+            str = str & vbTab & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(MyKey)
             '(Shortcat shows its number value as string! to fix this, push the Shortcut in
             'a Key Structure and convert it to string.)
 

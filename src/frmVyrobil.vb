@@ -55,13 +55,13 @@ Friend Class frmVyrobil
 	Private Sub llbMail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llbMail.LinkClicked, llbVb.LinkClicked
 		'Start your Internet browser pointing at your web page when the user clicks
 		'on the Web page LinkLabel
-		Dim MailAdress As System.Windows.Forms.LinkLabel = CType(sender, System.Windows.Forms.LinkLabel)
-		MailAdress.LinkVisited = True
+		Dim Odkaz As System.Windows.Forms.LinkLabel = CType(sender, System.Windows.Forms.LinkLabel)
+		Odkaz.LinkVisited = True
 		'Detects when the user clicks the LinkLabel
 		'The HyperJump function passes the Web address to shell32.dll and
 		'Microsoft Windows shell directs the web address to your Internet browser
 		'This opens a browser instance and loads the page
-		HyperJump(MailAdress.Text)
+		HyperJump(Odkaz.Text)
 	End Sub
 
 	Private Sub lblLic_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLic.Click
@@ -70,13 +70,11 @@ Friend Class frmVyrobil
     End Sub
 
 	Private Sub frmVyrobil_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		Dim cls_app As System.Diagnostics.FileVersionInfo
-		cls_app = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location)
-        lblApp.Text = cls_app.LegalTrademarks & "  " & cls_app.ProductName & "  Version " & cls_app.FileMajorPart & "." & cls_app.FileMinorPart & "." & cls_app.FileBuildPart
+		Dim Verze As System.Diagnostics.FileVersionInfo
+		Verze = FileVersionInfo.GetVersionInfo(System.Reflection.Assembly.GetExecutingAssembly.Location)
+        lblApp.Text = Verze.LegalTrademarks & "  " & Verze.ProductName & "  Version " & Verze.FileMajorPart & "." & Verze.FileMinorPart & "." & Verze.FileBuildPart
 
-        lblCop.Text = "Copyright © " & Mid(cls_app.LegalCopyright, 2, 9) & " by " & cls_app.CompanyName
-
-        cls_app = Nothing
+        lblCop.Text = "Copyright © " & Mid(Verze.LegalCopyright, 2, 9) & " by " & Verze.CompanyName
 
         Me.Text = LoadLanguage("frmVyrobil", "Caption")
     End Sub
