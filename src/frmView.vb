@@ -56,20 +56,19 @@ Friend Class frmView
     ''' Icons are picked by the item's position in cmuView. Positions 3 and 7 are separators and get
     ''' no icon. The text starts 20 px in to leave room for the icon.
     ''' </summary>
-    Private Sub miDel_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ciOpen.DrawItem, ciClose.DrawItem, ciSize.DrawItem, ciRotate.DrawItem, ciFullScreen.DrawItem, ciBack.DrawItem, ciNext.DrawItem
+    Private Sub ci_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles ciOpen.DrawItem, ciClose.DrawItem, ciSize.DrawItem, ciRotate.DrawItem, ciFullScreen.DrawItem, ciBack.DrawItem, ciNext.DrawItem
         Dim iMb As MenuItem
         Dim aframe As RectangleF
         Dim sf As StringFormat
         Dim iColor As Color
         Dim IsSelected As Boolean
-        Dim a As Short
+        Dim Ikona As Short
         iMb = CType(sender, MenuItem)
 
         aframe = New RectangleF(e.Bounds.Left + 20, e.Bounds.Top + 2, e.Bounds.Right, e.Bounds.Bottom - 2)
         sf = New StringFormat
         iColor = CType(IIf(iMb.Enabled, SystemColors.MenuText, SystemColors.InactiveBorder), Color)
-        IsSelected = False
-        a = -1
+        Ikona = -1
         iMb.OwnerDraw = True
         sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
         IsSelected = (e.State And DrawItemState.Selected) = DrawItemState.Selected
@@ -80,16 +79,16 @@ Friend Class frmView
             e.Graphics.FillRectangle(SystemBrushes.Menu, e.Bounds)
         End If
         Select Case iMb.Index
-            Case 0 : a = 14 'DNext
-            Case 1 : a = 15 'DBack
-            Case 2 : a = 16
-            Case 4 : a = 17
-            Case 5 : a = 18
-            Case 6 : a = 19
-            Case 8 : a = 2
+            Case 0 : Ikona = 14 'DNext
+            Case 1 : Ikona = 15 'DBack
+            Case 2 : Ikona = 16
+            Case 4 : Ikona = 17
+            Case 5 : Ikona = 18
+            Case 6 : Ikona = 19
+            Case 8 : Ikona = 2
         End Select
 
-        If a <> -1 Then e.Graphics.DrawImageUnscaled(frmMain.DefInstance.imgMain.Images.Item(a), e.Bounds.Left + 1, e.Bounds.Top + 1)
+        If Ikona <> -1 Then e.Graphics.DrawImageUnscaled(frmMain.DefInstance.imgMain.Images.Item(Ikona), e.Bounds.Left + 1, e.Bounds.Top + 1)
 
         Using Stetec As New SolidBrush(iColor)
             e.Graphics.DrawString(iMb.Text, eFont, Stetec, aframe, sf)
@@ -97,7 +96,7 @@ Friend Class frmView
         sf.Dispose()
     End Sub
 
-    Private Sub miDel_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles ciOpen.MeasureItem, ciClose.MeasureItem, ciSize.MeasureItem, ciRotate.MeasureItem, ciFullScreen.MeasureItem, ciBack.MeasureItem, ciNext.MeasureItem
+    Private Sub ci_MeasureItem(ByVal sender As Object, ByVal e As System.Windows.Forms.MeasureItemEventArgs) Handles ciOpen.MeasureItem, ciClose.MeasureItem, ciSize.MeasureItem, ciRotate.MeasureItem, ciFullScreen.MeasureItem, ciBack.MeasureItem, ciNext.MeasureItem
         Dim c As MenuItem
         Dim sf As StringFormat
         Dim tSize, iSize As Size
@@ -323,17 +322,17 @@ Friend Class frmView
     End Sub
 
     Private Sub RotateState(ByVal Rotate As Integer)
-        Const Sections As String = "RotateState"
+        Const KeyName As String = "RotateState"
         Dim Rot As Integer
-        Const Key As String = ""
+        Const DefaultValue As String = ""
         Const Str_Len As Integer = 5
-        Dim orkaAdr As String = Cesta & "\" & Soubor & ".pic"
+        Dim picCesta As String = Cesta & "\" & Soubor & ".pic"
         strin = New String(Chr(0), Str_Len)
 
         ' The section is the picture title and the key is "RotateState". The buffer is 5
         ' characters, so at most 4 come back, which is enough for "270". Text that is not a number
         ' counts as 0.
-        h = GetPrivateProfileString(lblTitle.Text, Sections, Key, strin, Str_Len, orkaAdr)
+        h = GetPrivateProfileString(lblTitle.Text, KeyName, DefaultValue, strin, Str_Len, picCesta)
         Rot = CInt(IIf(IsNumeric(Strings.Left(strin, h)), Strings.Left(strin, h), 0))
         ' Stored values stay in 0, 90, 180 and 270. Negative sums wrap to their positive turn. A
         ' full turn removes the key, so 270 + 90 reads back as 0 next time.
@@ -343,21 +342,21 @@ Friend Class frmView
         If Rot = -270 Then Rot = 90
         If Rot = 360 Or Rot = -360 Then
             ' A Nothing value deletes the key from the file.
-            WritePrivateProfileString(lblTitle.Text, Sections, Nothing, orkaAdr)
+            WritePrivateProfileString(lblTitle.Text, KeyName, Nothing, picCesta)
         Else
-            WritePrivateProfileString(lblTitle.Text, Sections, CStr(Rot), orkaAdr)
+            WritePrivateProfileString(lblTitle.Text, KeyName, CStr(Rot), picCesta)
         End If
     End Sub
 
     Public Sub showViewPicture()
-        Dim orkaAdr As String
+        Dim Obrazek As String
         Dim aImage As Image
         Dim ISize As Size
-        Dim Width, Height As Integer
+        Dim boxWidth, boxHeight As Integer
         Dim Rotate As Integer
-        Dim eWidth As Double
-        orkaAdr = frmMain.DefInstance.lsvPics.Items.Item(picIndex).Tag.ToString
-        If Not IsFile(orkaAdr) Then
+        Dim Pomer As Double
+        Obrazek = frmMain.DefInstance.lsvPics.Items.Item(picIndex).Tag.ToString
+        If Not IsFile(Obrazek) Then
             ' The item is dropped and nothing is shown. picIndex is left unchanged, so it now
             ' points at the item that followed, the first one when the last was dropped.
             frmMain.DefInstance.lsvPics.Items.Item(picIndex).Remove()
@@ -372,65 +371,62 @@ Friend Class frmView
         picBox.Image = Nothing
         ' Cursors (names ending in "ani" or "cur") stop here: the title is updated but no image
         ' is loaded, since they can't be read as images.
-        If LCase(Strings.Right(orkaAdr, 3)) = "ani" Or LCase(Strings.Right(orkaAdr, 3)) = "cur" Then Exit Sub
-        aImage = Image.FromFile(orkaAdr)
+        If LCase(Strings.Right(Obrazek, 3)) = "ani" Or LCase(Strings.Right(Obrazek, 3)) = "cur" Then Exit Sub
+        aImage = Image.FromFile(Obrazek)
         ISize = aImage.Size
         ' Image.FromFile holds the file open until disposal. This copy is opened only to read the
         ' size.
         aImage.Dispose()
                 
-        Const Sections As String = "RotateState"
-        Const Key As String = ""
+        Const KeyName As String = "RotateState"
+        Const DefaultValue As String = ""
         Const Str_Len As Integer = 5
         strin = New String(Chr(0), Str_Len)
-        h = GetPrivateProfileString(lblTitle.Text, Sections, Key, strin, Str_Len, Cesta & "\" & Soubor & ".pic")
+        h = GetPrivateProfileString(lblTitle.Text, KeyName, DefaultValue, strin, Str_Len, Cesta & "\" & Soubor & ".pic")
         Rotate = CInt(IIf(IsNumeric(Strings.Left(strin, h)), Strings.Left(strin, h), 0))
 
-        ' The names are crossed on purpose. An 800x600 picture with no stored turn gives
-        ' Height=800 and Width=600, which becomes an 800x600 box. With 90 stored it gives 600 and
-        ' 800, which becomes a 600x800 box.
+        ' An 800x600 picture with no stored turn becomes an 800x600 box. With 90 stored it
+        ' becomes a 600x800 box.
         If Rotate = 90 Or Rotate = 270 Then
-            Height = ISize.Height
-            Width = ISize.Width
+            boxWidth = ISize.Height
+            boxHeight = ISize.Width
         Else
-            Height = ISize.Width
-            Width = ISize.Height
+            boxWidth = ISize.Width
+            boxHeight = ISize.Height
         End If
 
         ' Icons skip the fit and keep their own size.
-        If Not CBool(LCase(orkaAdr) Like "*.ico") Then
+        If Not LCase(Obrazek) Like "*.ico" Then
             ' This is the box width divided by the box height. It keeps the aspect while one side
             ' is capped at the form size. For example, 2000x1000 on a 1000x800 form gives 2, so
             ' the box is 1000x500. The box's sides, turned as stored, are checked against the form.
-            eWidth = CDbl(Height / Width)
-            If Height > Me.Width Then
-                Height = Me.Width
-                Width = CInt(Height / eWidth)
-                If Width > Me.Height Then
-                    Width = Me.Height
-                    Height = CInt(Width * eWidth)
+            Pomer = boxWidth / boxHeight
+            If boxWidth > Me.Width Then
+                boxWidth = Me.Width
+                boxHeight = CInt(boxWidth / Pomer)
+                If boxHeight > Me.Height Then
+                    boxHeight = Me.Height
+                    boxWidth = CInt(boxHeight * Pomer)
                 End If
-            ElseIf Width > Me.Height Then
-                Width = Me.Height
-                Height = CInt(Width * eWidth)
-                If Height > Me.Width Then
-                    Height = Me.Width
-                    Width = CInt(Height / eWidth)
+            ElseIf boxHeight > Me.Height Then
+                boxHeight = Me.Height
+                boxWidth = CInt(boxHeight * Pomer)
+                If boxWidth > Me.Width Then
+                    boxWidth = Me.Width
+                    boxHeight = CInt(boxWidth / Pomer)
                 End If
             End If
         End If
 
-        ' From here Height holds the box width and Width the box height, so for 0 or 180 the
-        ' image's sides end up as they are, and for 90 or 270 they end up swapped.
-        picBox.Width = Height
-        picBox.Height = Width
-        picBox.Left = CInt(Me.Width / 2 - Height / 2)
-        picBox.Top = CInt(Me.Height / 2 - Width / 2)
+        picBox.Width = boxWidth
+        picBox.Height = boxHeight
+        picBox.Left = CInt(Me.Width / 2 - boxWidth / 2)
+        picBox.Top = CInt(Me.Height / 2 - boxHeight / 2)
 
         picBox.SizeMode = PictureBoxSizeMode.StretchImage
         ' The picture is shown as a 32-bit copy: Mono's libgdiplus draws nothing for a 24-bit
         ' image that fills the box at its own size.
-        aImage = Image.FromFile(orkaAdr)
+        aImage = Image.FromFile(Obrazek)
         picBox.Image = New Bitmap(aImage)
         aImage.Dispose()
         Select Case Rotate
@@ -451,12 +447,12 @@ Friend Class frmView
         Dim eHeight, eWidth As Integer
         ' The box keeps its current aspect and fills the form. A 400x200 box on a 1000x800 form
         ' becomes 1000x500.
-        Dim eMer As Double = picBox.Width / picBox.Height
+        Dim Pomer As Double = picBox.Width / picBox.Height
         eWidth = Me.Width
-        eHeight = CInt(Me.Width / eMer)
+        eHeight = CInt(Me.Width / Pomer)
         If eHeight > Me.Height Then
             eHeight = Me.Height
-            eWidth = CInt(Me.Height * eMer)
+            eWidth = CInt(Me.Height * Pomer)
         End If
         picBox.Width = eWidth
         picBox.Height = eHeight
